@@ -7,16 +7,15 @@ Public Class F
         Fenster.Show()
     End Sub
 
-    ''' <summary>Öffnet die Datei mit dem Programm; ohne Programm mit dem, das das System dafür vorsieht.</summary>
+    ''' <summary>Öffnet die Datei mit dem Programm; ohne Programm mit dem, das das System dafür vorsieht. Fehler gehen an den Aufrufer.</summary>
     Public Shared Sub OeffneProgrammMitDatei(ByVal Datei As String, ByVal Programm As String)
-        Try
-            If Programm = String.Empty Then
-                Process.Start(Datei)
-            Else
-                Process.Start(Programm, """" & Datei & """")
-            End If
-        Catch ex As Exception
-            FL(ex)
-        End Try
+        If Not IO.File.Exists(Datei) AndAlso Not IO.Directory.Exists(Datei) Then Throw New IO.FileNotFoundException("Datei nicht gefunden", Datei)
+        ' Mono öffnet eine Datei nicht mit dem Programm des Systems; unter Linux tut das xdg-open.
+        If Programm = String.Empty AndAlso Environment.OSVersion.Platform = PlatformID.Unix Then Programm = "xdg-open"
+        If Programm = String.Empty Then
+            Process.Start(Datei)
+        Else
+            Process.Start(Programm, """" & Datei & """")
+        End If
     End Sub
 End Class

@@ -142,7 +142,7 @@ Public Class frmMDI
         Try
             ' AppPathDon is concatenated directly, so it must already end with a path separator.
             Dim berichtgenerator As String = AppPathDon & "Alpha2_Help.pdf"
-            System.Diagnostics.Process.Start(berichtgenerator)
+            F.OeffneProgrammMitDatei(berichtgenerator, "")
         Catch ex As Exception
             ' Any failure to start the file is reported as a missing help file.
             MessageBox.Show("Die Hilfedatei konnte nicht gefunden werden", "Abbruch")

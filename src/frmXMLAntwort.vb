@@ -66,8 +66,8 @@ Public Class frmXMLAntwort
             ' The same file is overwritten on every click. Before xmlAnzeigen has run, the
             ' document is Nothing, and the exception is logged.
             _aktXDocument.Save(Datei)
-            ' Opens the file with whatever program Windows has associated with .xml.
-            Diagnostics.Process.Start(Datei)
+            ' Opens the file with whatever program the system has associated with .xml.
+            F.OeffneProgrammMitDatei(Datei, "")
         Catch ex As Exception
             HF.FL(ex)
         End Try

@@ -65,6 +65,11 @@ Public Class HelferTests
     End Sub
 
     <Fact>
+    Public Sub OeffneProgrammMitDatei_FehlendeDateiWirdGemeldet()
+        Assert.Throws(Of FileNotFoundException)(Sub() F.OeffneProgrammMitDatei(Path.Combine(_ordner, "fehlt.pdf"), ""))
+    End Sub
+
+    <Fact>
     Public Sub RvF_ErgebnisZeigtNurGesetzteWerte_AddWertS_Save()
         Dim r As New RvF
         Assert.Equal("Die Operation wurde korrekt ausgeführt.", r.Ergebnis)
