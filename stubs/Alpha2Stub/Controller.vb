@@ -1,7 +1,8 @@
-' Stand-in for the heating controller (a device, which is not rebuilt). It serves on 127.0.0.1 the
-' state loaded at start from Alpha2Stub.xml beside it: GET /data/static.xml, /data/dynamic.xml and
-' /data/cyclic.xml answer with it and DATETIME set to now; POST /data/changes.xml sets each value
-' it carries on the HEATAREA of the same nr and answers with the changed document.
+' Stand-in for the heating controller (a device, which is not rebuilt). It serves on this machine,
+' as 127.0.0.1 and as localhost, the state loaded at start from Alpha2Stub.xml beside it:
+' GET /data/static.xml, /data/dynamic.xml and /data/cyclic.xml answer with it and DATETIME set to
+' now; POST /data/changes.xml sets each value it carries on the HEATAREA of the same nr and answers
+' with the changed document.
 ' Start: mono Alpha2Stub.exe [port], the port of the program's url setting (8088 by default).
 Public Class Controller
     Private ReadOnly _listener As New System.Net.HttpListener
@@ -10,6 +11,7 @@ Public Class Controller
     Public Sub New(ByVal port As Integer, ByVal datei As String)
         _zustand = XDocument.Load(datei)
         _listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        _listener.Prefixes.Add("http://localhost:" & port & "/")
     End Sub
 
     Public Shared Sub Main(ByVal args As String())
