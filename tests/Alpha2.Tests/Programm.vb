@@ -50,10 +50,6 @@ Public Class Programm
         End Get
     End Property
 
-    Public Function Laeuft() As Boolean
-        Return _thread.IsAlive
-    End Function
-
     Public Function Beendet() As Boolean
         Return _thread.Join(10000)
     End Function

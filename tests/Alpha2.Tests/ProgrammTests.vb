@@ -218,18 +218,12 @@ Public Class ProgrammTests
 End Class
 
 Public Class EndeTests
-    Implements IClassFixture(Of Programm)
-
-    Private ReadOnly P As Programm
-
-    Public Sub New(ByVal programm As Programm)
-        P = programm
-    End Sub
 
     <Fact>
     Public Sub Ende_SchliesstDasProgramm()
-        Assert.True(P.Laeuft())
-        P.Ui(Sub() fS.EndeToolStripMenuItem.PerformClick())
-        Assert.True(P.Beendet())
+        Using p As New Programm
+            p.Ui(Sub() fS.EndeToolStripMenuItem.PerformClick())
+            Assert.True(p.Beendet())
+        End Using
     End Sub
 End Class
