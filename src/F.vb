@@ -9,7 +9,7 @@ Public Class F
 
     ''' <summary>Öffnet die Datei mit dem Programm; ohne Programm mit dem, das das System dafür vorsieht. Fehler gehen an den Aufrufer.</summary>
     Public Shared Sub OeffneProgrammMitDatei(ByVal Datei As String, ByVal Programm As String)
-        If Not IO.File.Exists(Datei) AndAlso Not IO.Directory.Exists(Datei) Then Throw New IO.FileNotFoundException("Datei nicht gefunden", Datei)
+        If Not DateiVorhanden(Datei) AndAlso Not VerzeichnisVorhanden(Datei) Then Throw New IO.FileNotFoundException("Datei nicht gefunden", Datei)
         ' Mono öffnet eine Datei nicht mit dem Programm des Systems; unter Linux tut das xdg-open.
         If Programm = String.Empty AndAlso Environment.OSVersion.Platform = PlatformID.Unix Then Programm = "xdg-open"
         If Programm = String.Empty Then
