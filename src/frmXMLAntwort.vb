@@ -32,7 +32,7 @@ Public Class frmXMLAntwort
 
         Try
             'XML Document als String umwandeln
-            Dim derXMlString As String = Xd.Declaration.ToString & donCRLF & Xd.ToString
+            Dim derXMlString As String = If(Xd.Declaration Is Nothing, "", Xd.Declaration.ToString & donCRLF) & Xd.ToString
 
             teOutput.Text = derXMlString
         Catch ex As Exception

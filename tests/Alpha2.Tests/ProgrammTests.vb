@@ -212,7 +212,8 @@ Public Class ProgrammTests
         P.Ui(Sub() frmXMLAntwort.fXmlBrowser.buBrowser.PerformClick())
         Dim gespeichert As XDocument = XDocument.Load(AppPathDon & "actual_static.xml")
         Assert.Equal("EZR000A1", gespeichert.Root.Element("Device").Element("ID").Value)
-        P.Ui(Sub() frmXMLAntwort.fXmlBrowser.xmlAnzeigen(XDocument.Parse("<?xml version=""1.0""?><Devices><Device/></Devices>")))
+        P.Ui(Sub() frmXMLAntwort.fXmlBrowser.xmlAnzeigen(XDocument.Parse("<Devices><Device/></Devices>")))
+        Assert.StartsWith("<Devices>", Angezeigt())
         Assert.Matches("^PC Zeit: \d{4}-\d\d-\d\dT\d\d:\d\d:\d\d\.\d{3}$", P.Ui(Function() frmXMLAntwort.fXmlBrowser.teZeitStempel.Text))
     End Sub
 End Class
