@@ -100,9 +100,9 @@ Public Class frmAlphaBase
     End Sub
 
     ''' <summary>
-    ''' Leaving the form stops polling.
+    ''' Closing the form stops polling; another window may be active while it polls.
     ''' </summary>
-    Private Sub frmAlphaBase_Leave(sender As Object, e As EventArgs) Handles Me.Leave
+    Private Sub frmAlphaBase_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         TimerBeenden()
     End Sub
 #End Region
