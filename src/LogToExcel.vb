@@ -63,13 +63,18 @@ Public Class LogToExcel
 
         '01.01.2016 Ermittelt werden wie viele Heatareas es gibt Hier wird auch noch unterstellt das nur eine Datei da ist!
         Dim Datei As String = String.Empty
+        Dim Gefunden As Boolean = False
         ' The column groups are counted from the first file whose ID matches, so every row assumes
-        ' the same number of HEATAREA elements as that file.
+        ' the same number of HEATAREA elements as that file. Without such a file nothing is written.
         For datnr As Integer = 0 To _DateienL.Count - 1
             Datei = _DateienL.Item(datnr)
 
-            If Me.checkXMLDatei(Datei) Then Exit For
+            If Me.checkXMLDatei(Datei) Then
+                Gefunden = True
+                Exit For
+            End If
         Next
+        If Not Gefunden Then Return False
 
         Dim AnzahlHA = From X In _aktXD.Elements(DeviceS).Descendants(HEATAREAS) Select X
 

@@ -93,9 +93,9 @@ Public Class frmMDI
                 MessageBox.Show("Keine Loggingdaten für ...static.xml vorhanden. Sie müssen erst Loggingdaten erzeugen.", "Abbruch")
                 Exit Sub
             End If
-            ' Paths are sorted ascending, so First returns the lowest-sorting static.xml path.
+            ' Names start with the time stamp, so a descending sort puts the latest static.xml first.
             Dim LastDatei = (From file In My.Computer.FileSystem.GetFiles(LoggingPath)
-                Order By file
+                Order By file Descending
                 Where file.ToString.EndsWith("static.xml")
                 Select (file)).First
             Dim xDoc As XDocument = XDocument.Load(LastDatei)
