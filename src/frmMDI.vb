@@ -141,8 +141,8 @@ Public Class frmMDI
     Private Sub HilfeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HilfeToolStripMenuItem.Click
         Try
             ' AppPathDon is concatenated directly, so it must already end with a path separator.
-            Dim berichtgenerator As String = AppPathDon & "Alpha2_Help.pdf"
-            F.OeffneProgrammMitDatei(berichtgenerator, "")
+            Dim Hilfedatei As String = AppPathDon & "Alpha2_Help.pdf"
+            F.OeffneProgrammMitDatei(Hilfedatei, "")
         Catch ex As Exception
             ' Any failure to start the file is reported as a missing help file.
             MessageBox.Show("Die Hilfedatei konnte nicht gefunden werden", "Abbruch")
