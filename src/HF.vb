@@ -126,7 +126,7 @@ Public Class HF
     End Function
 
 
-#Region " Public Function FL "
+#Region " Public Function donDBNullorNothingP2boolean "
     ''' <summary>Ersetzt teilweise el. Meldungen.</summary>
     ''' <param name="Pruefwert">In der Datenbank wird 1 oder 0 geliefert. Der String wird als 1 oder 0 behandelt. Ist es eine 1 wird true zurück geliefert, ansonsten false.</param>
     ''' <remarks>Prüft ob ein DBNULL bereits übergeben wurde. Liefert False wenn DBNULL vorhanden. </remarks>
@@ -143,7 +143,7 @@ Public Class HF
     End Function
 #End Region
 
-#Region "  "
+#Region " Public Function donDBNULL "
     ''' <summary>Ersetzt teilweise el. Meldungen.</summary>
     ''' <param name="Wert">In der Datenbank wird 1 oder 0 geliefert. Der String wird als 1 oder 0 behandelt. Ist es eine 1 wird true zurück geliefert, ansonsten false.</param>
     ''' <remarks>Prüft ob ein DBNULL bereits übergeben wurde. Antwort: Ist true wenn DBNULL sonst False.</remarks>
