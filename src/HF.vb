@@ -229,13 +229,12 @@ Public Class HF
             fS.ForeColor = Color.Red 'auffällig machen
         End If
         Try
-            Dim donText As String = FehlerLogDatei
             Dim donDateiText As String = Now.ToString & donCRLF & derFehler & donCRLF & donCRLF
 
 
             ' Code page 1252. Characters outside it are replaced. AppendAllText creates the log
             ' file if it does not exist.
-            File.AppendAllText(donText, donDateiText, System.Text.Encoding.GetEncoding(1252))
+            File.AppendAllText(FehlerLogDatei, donDateiText, System.Text.Encoding.GetEncoding(1252))
         Catch ex As Exception
             ' A failing log write is shown directly instead of going through FL again, which would
             ' try the same file once more.
@@ -251,16 +250,15 @@ Public Class HF
     End Sub
 
     Public Shared Sub DateiSchreibeRein(ByVal DateiName As String, ByVal derText As String, ByVal WennSchonVorhandenAnhaengen As Boolean, ByVal dasEncoding As System.Text.Encoding)
-        Dim Encoding As System.Text.Encoding = dasEncoding
         Dim fiFile As New FileInfo(DateiName)
         Dim swWriter As StreamWriter = Nothing
         Try
             ' The flag only matters for an existing file: it is appended to or overwritten. A
             ' missing file is created in both branches.
             If fiFile.Exists Then
-                swWriter = New StreamWriter(DateiName, WennSchonVorhandenAnhaengen, Encoding)
+                swWriter = New StreamWriter(DateiName, WennSchonVorhandenAnhaengen, dasEncoding)
             Else
-                swWriter = New StreamWriter(DateiName, False, Encoding)
+                swWriter = New StreamWriter(DateiName, False, dasEncoding)
             End If
 
             swWriter.Write(derText)
@@ -298,9 +296,7 @@ Public Class HF
             ' as UTF-8 despite the encoding passed in.
             streamr = New StreamReader(Dateiname, ENC)
 
-            Dim text As String = streamr.ReadToEnd
-
-            DateiLesen = text
+            DateiLesen = streamr.ReadToEnd
 
         Catch ex As Exception
             FL(ex)

@@ -1,5 +1,5 @@
 Public Class LogToExcel
-    Private _DateiPfad
+    Private _DateiPfad As String
     Private _DateienL As List(Of String)
     Public DateienInsgesamt As Integer
     Private _DateienVerarbeitet As Integer = 0
@@ -168,17 +168,14 @@ Public Class LogToExcel
                                HEATAREA_NR_Attribut = XE.Attribute("nr").Value
 
             For Each X In XH
-                Dim HEATAREA_NR As String
                 Dim this As String = ";" & X.HEATAREA_NAME & ";" & X.HEATAREA_MODE & ";" & X.T_ACTUAL & ";" & X.T_ACTUAL_EXT & ";" & X.T_TARGET & ";" & X.HEATAREA_STATE & ";" & X.PROGRAM_SOURCE &
                     ";" & X.PROGRAM_WEEK & ";" & X.PROGRAM_WEEKEND & ";" & X.T_HEAT_DAY & ";" & X.T_HEAT_NIGHT & ";" & X.HEATAREA_NR_Attribut
-
-                HEATAREA_NR = X.HEATAREA_NR_Attribut
 
                 ' The controller is matched to the area through the same "nr" attribute, and only
                 ' the first match is used. If no controller matches, XR1 is Nothing and the row
                 ' fails.
                 Dim XR = From XE In _aktXD.Elements(DeviceS).Descendants(HEATCTRLS)
-                            Where XE.Attribute("nr") = HEATAREA_NR
+                            Where XE.Attribute("nr") = X.HEATAREA_NR_Attribut
                             Select INUSE = XE.Element("INUSE").Value,
                                 ACTOR = XE.Element("ACTOR").Value,
                                 HEATCTRL_STATE = XE.Element("HEATCTRL_STATE").Value,

@@ -88,7 +88,7 @@ Public Class frmMDI
         Try
             ' GetFiles throws when the logging folder does not exist; the Catch below logs that
             ' and skips the export. Only full paths ending in "static.xml" count.
-            Statistics = My.Computer.FileSystem.GetFiles(LoggingPath).Where(Function(file) file.ToString.EndsWith("static.xml")).Select(Function(file) (file)).Count
+            Statistics = My.Computer.FileSystem.GetFiles(LoggingPath).Where(Function(file) file.ToString.EndsWith("static.xml")).Count
             If Statistics < 1 Then
                 MessageBox.Show("Keine Loggingdaten für ...static.xml vorhanden. Sie müssen erst Loggingdaten erzeugen.", "Abbruch")
                 Exit Sub
@@ -101,9 +101,7 @@ Public Class frmMDI
             Dim xDoc As XDocument = XDocument.Load(LastDatei)
             ' First throws when the file has no Devices/Device element, which ends the export
             ' through the Catch.
-            Dim result As String = (From X In xDoc.<Devices>.<Device> Select X.<ID>.Value).First()
-
-            devicename = result
+            devicename = (From X In xDoc.<Devices>.<Device> Select X.<ID>.Value).First()
         Catch ex As Exception
             FL(ex)
             Exit Sub

@@ -32,9 +32,7 @@ Public Class frmXMLAntwort
 
         Try
             'XML Document als String umwandeln
-            Dim derXMlString As String = If(Xd.Declaration Is Nothing, "", Xd.Declaration.ToString & donCRLF) & Xd.ToString
-
-            teOutput.Text = derXMlString
+            teOutput.Text = If(Xd.Declaration Is Nothing, "", Xd.Declaration.ToString & donCRLF) & Xd.ToString
         Catch ex As Exception
             HF.FL(ex)
         End Try
